@@ -3,6 +3,8 @@ Public Class Form1
     Private pregunta, respuesta As String
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Seeds Rnd from the clock, so each start asks other questions.
+        Randomize()
         crearpregunta()
     End Sub
 
@@ -95,8 +97,9 @@ Public Class Form1
         Select Case persona
             Case 1
                 conj = raiz + "o"
-                ' Verbs ending in -ger change g to j in the first person, so "coger" gives "cojo".
-                If Mid(verbo, Len(verbo) - 2, 3) = "ger" Then
+                ' Verbs ending in -ger or -gir change g to j in the first person, so "coger" gives "cojo"
+                ' and "dirigir" gives "dirijo".
+                If Mid(verbo, Len(verbo) - 2, 3) = "ger" Or Mid(verbo, Len(verbo) - 2, 3) = "gir" Then
                     conj = Mid(verbo, 1, Len(verbo) - 3) + "jo"
                 End If
             Case 2

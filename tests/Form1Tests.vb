@@ -50,6 +50,21 @@ Public Class Form1Tests
             Assert.Contains(p(0), f.lstVerbos.Items.Cast(Of String)())
             Assert.Contains(pronombres, Function(x) x.Contains(p(1)))
         End Using
+        ' Rnd starts from the same state on each new thread, as in each new run: a start must seed it.
+        Dim alEmpezar = Function()
+                            Dim siguiente As Single
+                            Dim hilo As New Threading.Thread(Sub()
+                                                                 Using g As New conjugaciones1.Form1
+                                                                     g.Show()
+                                                                     siguiente = Rnd()
+                                                                 End Using
+                                                             End Sub)
+                            hilo.Start()
+                            hilo.Join()
+                            Threading.Thread.Sleep(50)
+                            Return siguiente
+                        End Function
+        Assert.NotEqual(alEmpezar(), alEmpezar())
     End Sub
 
     <Fact>
@@ -95,6 +110,7 @@ Public Class Form1Tests
             Assert.Equal({"como", "comes", "come", "comemos", "coméis", "comen"}, formas("comer"))
             Assert.Equal({"vivo", "vives", "vive", "vivimos", "vivís", "viven"}, formas("vivir"))
             Assert.Equal("cojo", f.conjugar("coger", 1))
+            Assert.Equal("dirijo", f.conjugar("dirigir", 1))
             Assert.All(formas("oír").Skip(1), Sub(forma) Assert.Equal("", forma))
         End Using
     End Sub
