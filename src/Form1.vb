@@ -56,7 +56,7 @@ Public Class Form1
                     enletras = "él"
                 ElseIf n = 2 Then
                     enletras = "ella"
-                ElseIf n = "3" Then
+                ElseIf n = 3 Then
                     enletras = "usted"
                 End If
             Case 4
@@ -79,7 +79,7 @@ Public Class Form1
                     enletras = "ellos"
                 ElseIf n = 2 Then
                     enletras = "ellas"
-                ElseIf n = "3" Then
+                ElseIf n = 3 Then
                     enletras = "ustedes"
                 End If
         End Select
